@@ -29,6 +29,12 @@ Module mycode
     Public minprob As Integer = -999
     Public maxprob As Integer = 999
     Public mylanguage As Integer = 1
+    ''' <summary>
+    ''' Values of mylanguage beyond the Language menu's 1 Kanji, 2 Kana and 3 English.
+    ''' </summary>
+    Public Enum myIlanguage
+        Chinese = 4
+    End Enum
 
     Public inifile As String = "MouseFlash.ini"
     Public version As String = "V1.2"

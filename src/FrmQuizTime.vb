@@ -1,4 +1,4 @@
-Public Class Question
+Public Class FrmQuizTime
     ''' <summary>
     ''' Slots 1 to 32 map to Button1 to Button32, and slot 0 is unused. Screen layout does not
     ''' follow the numbering.
