@@ -150,7 +150,7 @@ Public Class MouseFlash
         sr = New System.IO.StreamReader(filen)
         Do While sr.Peek() >= 0
             lin = Trim(sr.ReadLine())
-            ' Blank lines and lines starting with ' are skipped. A word line reads "kanji (kana) :
+            ' Blank lines and lines starting with ' are skipped. A word line reads "kanji (kana) ::
             ' meaning".
             If Len(lin) > 0 And leftstr(lin, 1) <> "'" Then
                 lastk = Trim(NCoreGetItem(lin, "(", 0))
@@ -184,7 +184,7 @@ Public Class MouseFlash
                         Dim asw As System.IO.StreamWriter
                         asw = New System.IO.StreamWriter(mycode.WordFile, True, System.Text.Encoding.Unicode)
                         Dim myline As String
-                        myline = lastk & " (" & Trim(hirigana) & ") : " & Trim(enjoy)
+                        myline = lastk & " (" & Trim(hirigana) & ") :: " & Trim(enjoy)
                         asw.WriteLine(myline)
                         asw.Close()
                     End If
@@ -531,6 +531,7 @@ Public Class MouseFlash
                 TestTimer.Enabled = True
             Case "60mins"
                 TestTimer.Interval = 3600000
+                TestTimer.Enabled = True
             Case "off"
                 TestTimer.Enabled = False
             Case "test me"

@@ -130,6 +130,8 @@ Public Class frmSearch
                 If ccount = 1000 Then
                     search = 1000 : Exit Function
                 End If
+
+                ccount = ccount + 1
             End If
 
 
