@@ -130,7 +130,7 @@ Public Class MouseFlash
             Rename(WordFile & ".scores", WordFile & ".scores.bak")
         End If
         sw = New System.IO.StreamWriter(WordFile & ".scores", False, System.Text.Encoding.Unicode)
-        For i = 1 To MaxData
+        For i = 0 To MaxData
             sw.WriteLine(DataK(i) & "\" & DataScore(i) & "\" & DataEg(i) & "\" & DataEgCount(i))
         Next
         sw.Close()
@@ -579,7 +579,7 @@ Public Class MouseFlash
                 Dim scoretotal As Single
                 Dim lsc As String
                 Dim i As Integer
-                For i = 1 To MaxData
+                For i = 0 To MaxData
                     ' Scores are shifted by +20 into the 0..80 table, so -20 lands in bucket 0 and
                     ' 0 in bucket 20.
                     lsc = DataScore(i)
@@ -593,14 +593,14 @@ Public Class MouseFlash
                 Dim minscore As Integer
                 Dim maxscore As Integer
                 Dim lin As Integer
-                mystringout = "Wordlist size " & mycode.MaxData & " - "
+                mystringout = "Wordlist size " & mycode.MaxData + 1 & " - "
                 minscore = 50
                 maxscore = 0
                 For i = 0 To 80
                     If scoretable(i) > 0 And i < minscore Then minscore = i
                     If scoretable(i) > 0 And i > maxscore Then maxscore = i
                 Next
-                If mycode.MaxData > 0 Then mystringout = mystringout & "Average Score " & scoretotal / mycode.MaxData & vbCrLf
+                If mycode.MaxData >= 0 Then mystringout = mystringout & "Average Score " & scoretotal / (mycode.MaxData + 1) & vbCrLf
                 For i = minscore To maxscore
                     ' Pads labels from -9 to 9 with one space so the colons line up with two-digit
                     ' labels.
@@ -609,7 +609,7 @@ Public Class MouseFlash
                     If scoretable(i) > 0 Then mystringout = mystringout & "|"
                     ' Bar length is proportional to the share of the list. For example, 10 of 200
                     ' words gives 30 bars.
-                    For lin = 1 To Int(scoretable(i) * 600 / mycode.MaxData)
+                    For lin = 1 To Int(scoretable(i) * 600 / (mycode.MaxData + 1))
                         mystringout = mystringout & "|"
                     Next
                     If scoretable(i) > 0 Then mystringout = mystringout & "     " & scoretable(i) & ""
