@@ -163,7 +163,7 @@ Public Class MouseFlash
                     enjoy = Trim(Replace(Replace(lin, "Meaning:", ""), ":", ""))
                 End If
                 kmatch = True
-                For i = 1 To mycode.MaxData
+                For i = 0 To mycode.MaxData
                     ' A word already present with the same kanji and kana is not added again. On
                     ' import (downgrade) its score drops by 5 instead.
                     If (mycode.DataK(i) = lastk And mycode.DataH(i) = hirigana) Then

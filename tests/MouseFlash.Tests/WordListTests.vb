@@ -7,7 +7,7 @@ Public Class WordListTests
     Public Sub ImportAddsNewWordsAndMarksDownKnownOnes()
         Dim list As String = WriteList("猫 (ねこ) :: cat", "犬 (いぬ) :: dog")
         Dim f As MouseFlash = StartOn(list)
-        File.WriteAllLines("more.txt", {"犬 (いぬ) :: dog", "山 (やま) :: mountain", "水 (みず)", "Meaning: water"}, Text.Encoding.Unicode)
+        File.WriteAllLines("more.txt", {"猫 (ねこ) :: cat", "山 (やま) :: mountain", "水 (みず)", "Meaning: water"}, Text.Encoding.Unicode)
         ' The file dialog is taken to the folder first, as it may open on one that is gone.
         WhenShown(Sub(d)
                       Answer(d, CurDir(), "Open")
@@ -15,7 +15,7 @@ Public Class WordListTests
                   End Sub)
         Menu(f, "Import")
         Assert.Equal(3, MaxData)
-        Assert.Equal("-5", DataScore(1))
+        Assert.Equal("-5", DataScore(0))
         ResetState()
         StartOn(list)
         Assert.Equal({"山", "やま", "mountain", "水", "みず", "water"}, {DataK(2), DataH(2), DataE(2), DataK(3), DataH(3), DataE(3)})
