@@ -127,7 +127,7 @@ Public Class FrmQuizTime
                     hinttype += 1
                 Loop
 
-                If myforcedanswer <= 0 Then
+                If myforcedanswer < 0 Then
                     b = Int(Rnd() * (MaxData + 1))
                     Dim tries As Integer = 0
                     Dim k As Integer = 0
@@ -167,7 +167,7 @@ Public Class FrmQuizTime
                 End If
                 answernum = b
             End If
-            If answernum <= 0 Then answernum = Int(Rnd() * (MaxData + 1))
+            If answernum < 0 Then answernum = Int(Rnd() * (MaxData + 1))
 
             ' Word score decides the number of choices. 5 or less gives 8, 6 to 10 gives 16, and
             ' over 10 gives 32.
@@ -488,7 +488,7 @@ Public Class FrmQuizTime
 
     ''' <summary>
     ''' The default of 999999 questions keeps the quiz running until the window is closed. A
-    ''' ForcedAnswer of 0 or less means random words.
+    ''' ForcedAnswer below 0 means random words.
     ''' </summary>
     Public Sub New(Optional ByVal questions As Integer = 999999, Optional ByVal ForcedAnswer As Integer = -1)
         MyBase.New()

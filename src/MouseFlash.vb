@@ -415,12 +415,12 @@ Public Class MouseFlash
         maxn = -1
         ' maxn ends as the last index whose score is -19 or lower. If there is none, no drill
         ' runs.
-        For i = 1 To MaxData
+        For i = 0 To MaxData
             If DataScore(i) <= -19 Then
                 maxn = i
             End If
         Next
-        If maxn <= 0 Then Exit Sub
+        If maxn < 0 Then Exit Sub
         TestTimer.Enabled = False
         DrillTimer.Enabled = False
         If autosave >= 10 Then

@@ -122,10 +122,35 @@ Public Class QuizTests
                   End Sub)
         Fire(f, "DrillTimer_Tick")
         Assert.Equal({3, 2, 3}, {forced, count, asked})
-        forced = 0
-        DataScore(1) = "0" : DataScore(3) = "0"
+        ' The list's first word is index 0 and is drilled like any other.
+        forced = -1 : asked = -1
+        DataScore(1) = "0" : DataScore(3) = "0" : DataScore(0) = "-20"
         Fire(f, "DrillTimer_Tick")
-        Assert.Equal(0, forced)
+        Assert.Equal({0, 0}, {forced, asked})
+        forced = -1
+        DataScore(0) = "0"
+        Fire(f, "DrillTimer_Tick")
+        Assert.Equal(-1, forced)
+    End Sub
+
+    <Fact>
+    Public Sub AQuestionOnTheFirstWordScoresThatWord()
+        Dim words As New List(Of String)
+        For n As Integer = 0 To 29
+            words.Add("語" & n & " (ご" & n & ") :: word " & n)
+        Next
+        Dim f As MouseFlash = StartOn(WriteList(words.ToArray))
+        ' HeavyDrillRange -5 to -3 leaves only word 0 to ask.
+        DataScore(0) = "-4" : minprob = -5 : maxprob = -3
+        WhenShown(Sub(q)
+                      Dim quiz As FrmQuizTime = q
+                      quiz.LblTime.Text = "20"
+                      Click(AnswerButton(quiz))
+                      quiz.Close()
+                  End Sub)
+        Menu(f, "Test Me")
+        Assert.Equal("-3", DataScore(0))
+        Assert.Equal({"語0\1\-3"}, File.ReadAllLines("words.txt.replay", Text.Encoding.Unicode))
     End Sub
 
     <Fact>
