@@ -363,10 +363,12 @@ Public Class frmSearch
 
                 If addpos >= 0 Then
                     If ExampleJ(addpos) <> "" And addpos < 30 Then
-                        ' Only the entry at addpos moves down one slot; slot 30 has no slot after
-                        ' it, so its old entry is simply overwritten by the new sentence.
-                        ExampleJ(addpos + 1) = ExampleJ(addpos)
-                        ExampleE(addpos + 1) = ExampleE(addpos)
+                        ' Every entry from addpos on moves down one slot; the entry in slot 30
+                        ' drops off the end. In slot 30 itself the new sentence overwrites it.
+                        For advpos = 29 To addpos Step -1
+                            ExampleJ(advpos + 1) = ExampleJ(advpos)
+                            ExampleE(advpos + 1) = ExampleE(advpos)
+                        Next
                     End If
 
                     ExampleJ(addpos) = NCoreGetItem(kanjiline, vbTab, 0)

@@ -117,6 +117,22 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub DetailPaneKeepsEveryExampleShortestFirst()
+        Dim s As frmSearch = OpenDictionary()
+        WriteEuc("examples", "A: 猫は魚を食べる。" & vbTab & "The cat eats fish.#ID=1", "B: 猫 は 魚", "A: 猫が好きです。" & vbTab & "I like cats.#ID=2", "B: 猫 が 好き",
+                 "A: 猫だ。" & vbTab & "It is a cat.#ID=3", "B: 猫 だ")
+        Search(s, "猫", s.BtnFullSearch)
+        s.LstResults.SelectedIndex = 1
+        Fire(s, "Timer1_Tick")
+        Dim at As New List(Of Integer)
+        For Each part As String In {"猫だ。", "It is a cat.", "猫が好きです。", "I like cats.", "猫は魚を食べる。", "The cat eats fish."}
+            at.Add(s.RtbAdvancedResults.Text.IndexOf(part))
+        Next
+        Assert.DoesNotContain(-1, at)
+        Assert.Equal(at.OrderBy(Function(i) i), at)
+    End Sub
+
+    <Fact>
     Public Sub CopiedTextIsSearchedAtOnce()
         Dim s As frmSearch = OpenDictionary()
         Clipboard.SetText("子猫")
