@@ -167,7 +167,6 @@ Public Class FrmQuizTime
                 End If
                 answernum = b
             End If
-            If answernum < 0 Then answernum = Int(Rnd() * (MaxData + 1))
 
             ' Word score decides the number of choices. 5 or less gives 8, 6 to 10 gives 16, and
             ' over 10 gives 32.
