@@ -140,17 +140,21 @@ Public Class QuizTests
             words.Add("語" & n & " (ご" & n & ") :: word " & n)
         Next
         Dim f As MouseFlash = StartOn(WriteList(words.ToArray))
-        ' HeavyDrillRange -5 to -3 leaves only word 0 to ask.
-        DataScore(0) = "-4" : minprob = -5 : maxprob = -3
+        ' HeavyDrillRange -5 to -3 leaves only word 0 to ask. Three quizzes, so that a random
+        ' word scored in its place can't pass by chance.
+        minprob = -5 : maxprob = -3
         WhenShown(Sub(q)
                       Dim quiz As FrmQuizTime = q
                       quiz.LblTime.Text = "20"
                       Click(AnswerButton(quiz))
                       quiz.Close()
                   End Sub)
-        Menu(f, "Test Me")
-        Assert.Equal("-3", DataScore(0))
-        Assert.Equal({"語0\1\-3"}, File.ReadAllLines("words.txt.replay", Text.Encoding.Unicode))
+        For n As Integer = 1 To 3
+            DataScore(0) = "-4"
+            Menu(f, "Test Me")
+            Assert.Equal("-3", DataScore(0))
+        Next
+        Assert.Equal({"語0\1\-3", "語0\1\-3", "語0\1\-3"}, File.ReadAllLines("words.txt.replay", Text.Encoding.Unicode))
     End Sub
 
     <Fact>
