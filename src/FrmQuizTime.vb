@@ -307,9 +307,11 @@ Public Class FrmQuizTime
 
             If myquestions = 0 Then
                 ' Terminate is set to False only here. Closing the window any other way leaves it
-                ' True.
+                ' True. The countdown stops and no further question is built.
                 Terminate = False
+                TmrCountDown.Enabled = False
                 Me.Close()
+                Exit Sub
             End If
             newword()
         Else

@@ -151,11 +151,11 @@ Public Class MouseFlash
         Do While sr.Peek() >= 0
             lin = Trim(sr.ReadLine())
             ' Blank lines and lines starting with ' are skipped. A word line reads "kanji (kana) ::
-            ' meaning".
+            ' meaning" or "kanji (kana) : meaning".
             If Len(lin) > 0 And leftstr(lin, 1) <> "'" Then
                 lastk = Trim(NCoreGetItem(lin, "(", 0))
                 hirigana = Trim(ncoregetbetween(lin, "(", ")"))
-                enjoy = Trim(NCoreGetItem(lin, ":", 2)) & Trim(NCoreGetItem(lin, ":", 3))
+                enjoy = Trim(NCoreGetItem(lin, ":", 1)) & Trim(NCoreGetItem(lin, ":", 2)) & Trim(NCoreGetItem(lin, ":", 3))
                 ' With no colon on the word line, the meaning is taken from the next line with any
                 ' "Meaning:" label and colons removed.
                 If InStr(lin, ":") = 0 Then
@@ -764,6 +764,8 @@ Public Class MouseFlash
         Dim abyte As Integer
         abyte = mytransp * 255
         If abyte > 255 Then abyte = 255
+        ' Rows whose outline would reach past the 240-pixel bitmap are not scanned.
+        If mmy > 240 - 1 - bbord Then mmy = 240 - 1 - bbord
         For y = 1 To mmy
             For x = 1 To 320 - 1 - bbord
                 Dim help As Color

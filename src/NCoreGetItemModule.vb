@@ -27,7 +27,8 @@ Module NCoreGetItemModule
     ''' brackets stay in the result: ("a,(b,c),d", ",", 1, "(") gives "(b,c)".
     ''' </summary>
     Public Function NCoreGetItem(ByVal lin As String, ByVal ch As String, ByVal pos As Integer, ByVal brackets As String) As String
-        ' sp is a stack of open markers; a separator splits only while it is empty.
+        ' sp is a stack of open markers; a separator splits only while it is empty. Brackets inside
+        ' quotes are plain text.
         Dim sp As String = ""
         Dim ret As String = ""
         Dim start As Integer = 0
@@ -51,13 +52,13 @@ Module NCoreGetItemModule
                 Else
                     sp = sp & """"
                 End If
-            ElseIf (cur = "(" Or cur = ")") And InStr(brackets, "(") > 0 Then
+            ElseIf (cur = "(" Or cur = ")") And InStr(brackets, "(") > 0 And Right(sp, 1) <> """" Then
                 If Right(sp, 1) = "(" And cur = ")" And Not sp = "" Then
                     sp = Left(sp, Len(sp) - 1)
                 Else
                     sp = sp & "("
                 End If
-            ElseIf (cur = "{" Or cur = "}") And InStr(brackets, "{") > 0 Then
+            ElseIf (cur = "{" Or cur = "}") And InStr(brackets, "{") > 0 And Right(sp, 1) <> """" Then
                 If Right(sp, 1) = "{" And cur = "}" And Not sp = "" Then
                     sp = Left(sp, Len(sp) - 1)
                 Else
@@ -155,10 +156,10 @@ Module NCoreGetItemModule
         Dim istart, iend As Integer
         Dim r As String
 
-        ' Both delimiters are searched from the start of lin: ("x[ab]y","[","]") gives istart 3,
-        ' iend 5 and "ab". A missing delimiter returns "".
+        ' The right delimiter is searched from after the left one: ("x[ab]y","[","]") gives
+        ' istart 3, iend 5 and "ab". A missing delimiter returns "".
         istart = InStr(lin, lf) + Len(lf)
-        iend = InStr(lin, rt)
+        iend = InStr(istart, lin, rt)
 
         If InStr(lin, lf) = 0 Or iend = 0 Then
             r = ""

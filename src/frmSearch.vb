@@ -42,7 +42,7 @@ Public Class frmSearch
         ' The full edict file is tried when the subset gave 10 or fewer. kanjidic is also tried
         ' for a single character above code 256, so one kanji such as "猫" always gets its kanji
         ' entry.
-        If numresults <= 10 Or (Len(Trim(TxtSearchFor.Text)) = 1 And AscW(Trim(TxtSearchFor.Text)) > 256) Then
+        If numresults <= 10 Or (Len(Trim(TxtSearchFor.Text)) = 1 AndAlso AscW(Trim(TxtSearchFor.Text)) > 256) Then
             ksearch("kanjidic")
         End If
 

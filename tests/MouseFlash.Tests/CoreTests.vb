@@ -12,6 +12,8 @@ Public Class CoreTests
         Assert.Equal(0, NcoreCountItems("", "\"))
         Assert.Equal("ねこ", ncoregetbetween("猫 (ねこ) :: cat", "(", ")"))
         Assert.Equal("", ncoregetbetween("猫 :: cat", "(", ")"))
+        ' A bracket inside quotes is text, not an opening.
+        Assert.Equal({"""a)b""", "c"}, {NCoreGetItem("""a)b"",c", ",", 0, """("), NCoreGetItem("""a)b"",c", ",", 1, """(")})
     End Sub
 
     <Fact>

@@ -21,6 +21,13 @@ Public Class FlashTests
         Menu(f, "3-English")
         Fire(f, "TmrNewWord_Tick")
         Assert.True(f.Width > kanjiwidth * 3)
+        ' At 16x the word is taller than the 240-pixel canvas; it and its reveal are still drawn.
+        Menu(f, "16x")
+        Fire(f, "TmrNewWord_Tick")
+        For n As Integer = 0 To 30
+            Fire(f, "TimerFlash_Tick")
+        Next
+        Assert.False(f.TimerFlash.Enabled)
     End Sub
 
     <Fact>

@@ -56,6 +56,8 @@ Public Class QuizTests
         Menu(f, "Test Me")
         Assert.True(openafter3)
         Assert.False(quiz.Visible)
+        ' The last answer ends the quiz: no further question counts down on the closed window.
+        Assert.False(quiz.TmrCountDown.Enabled)
         Assert.Equal(72, Score)
         Assert.Equal(4, questions)
         Dim replay() As String = File.ReadAllLines("words.txt.replay", Text.Encoding.Unicode)

@@ -65,6 +65,10 @@ Public Class SearchTests
         Fire(s, "Timer3_Tick")
         Assert.Equal(0, s.LstResults.SelectedIndex)
         Assert.Equal({"No results"}, Search(s, "馬", s.BtnSmartSearch))
+        ' Enter on a box of spaces searches for a space, which every line holds.
+        s.TxtSearchFor.Text = " "
+        Fire(s, "TxtSearchFor_KeyDown", New KeyEventArgs(Keys.Enter))
+        Assert.Equal(5, Results(s).Length)
     End Sub
 
     <Fact>
