@@ -585,7 +585,7 @@ Public Class MouseFlash
                     lsc = DataScore(i)
                     lsc = lsc + 20
                     If lsc < 0 Then lsc = 0
-                    If lsc > 80 Then lsc = 40
+                    If lsc > 80 Then lsc = 80
                     scoretable(lsc) = scoretable(lsc) + 1
                     scoretotal = scoretotal + DataScore(i)
                 Next

@@ -59,6 +59,7 @@ Module NcoreGetIniValuemodule
                 sw = New IO.StreamWriter(filenm & ".tmp", False)
             Catch ex As Exception
                 NCoreLogfile.Logfile.NCoreLogfileMessage("IniValue Could not open ini file for writing -" & filen & "," & ex.Message, 10)
+                sr.Close()
                 Exit Sub
             End Try
 
@@ -199,6 +200,7 @@ Module NcoreGetIniValuemodule
                     sr.Close()
                 Catch ex As Exception
                     NCoreLogfile.Logfile.NCoreLogfileMessage("IniValue Could not process ini file -" & filen & "," & ex.Message, 9)
+                    sr.Close()
                 Finally
                     sr = Nothing
                 End Try
@@ -270,7 +272,8 @@ Module NcoreGetIniValuemodule
             ' key b is item 2 and its value item 3.
             lin = Replace(lin, "=", ";")
 
-            Dim pp As Integer = NcoreGetItemPos(LCase(lin), LCase(var), ";")
+            ' pp counts the items before the key itself, which a value equal to var cannot match.
+            Dim pp As Integer = NcoreCountItems(Left(lin, InStr(";" & LCase(lin2), ";" & LCase(var) & "=") - 1), ";")
             Return NCoreGetItem(lin, ";", pp + 1)
 
         End If

@@ -76,7 +76,7 @@ Public Class frmSearch
         ' A relative name, so the file is looked for in the current working directory.
         If System.IO.File.Exists(filen) = False Then Exit Function
 
-        trans = TxtSearchFor.Text
+        trans = LCase(TxtSearchFor.Text)
         ccount = 0
 
         Str1 = "" : Str2 = "" : Str3 = ""
@@ -103,8 +103,7 @@ Public Class frmSearch
             found = False
             If threeterms Then
                 found = True
-                ' Only the line is lowercased, not the query. Clipboard text arrives lowercased,
-                ' but typed text is matched as it is.
+                ' The line and the query are both lowercased, so case is ignored.
                 strpos1 = InStr(LCase(lookat), Str1)
                 strpos2 = InStr(LCase(lookat), Str2)
                 strpos3 = InStr(LCase(lookat), Str3)
@@ -136,6 +135,7 @@ Public Class frmSearch
 
 
         Loop
+        a.Close()
 
         Me.ResumeLayout()
         search = ccount
@@ -162,7 +162,7 @@ Public Class frmSearch
         If TxtSearchFor.Text = "" Then Exit Function
         If System.IO.File.Exists(filen) = False Then Exit Function
 
-        trans = TxtSearchFor.Text
+        trans = LCase(TxtSearchFor.Text)
         ccount = 0
 
         Str1 = "" : Str2 = "" : Str3 = ""
@@ -211,6 +211,7 @@ Public Class frmSearch
 
 
         Loop
+        a.Close()
 
         Me.ResumeLayout()
         Nsearch = ccount
@@ -241,7 +242,7 @@ Public Class frmSearch
         If TxtSearchFor.Text = "" Then Exit Function
         If System.IO.File.Exists(filen) = False Then Exit Function
 
-        trans = TxtSearchFor.Text
+        trans = LCase(TxtSearchFor.Text)
         ccount = 0
 
         Str1 = "" : Str2 = "" : Str3 = ""
@@ -302,6 +303,7 @@ Public Class frmSearch
 
 
         Loop
+        a.Close()
 
         Me.ResumeLayout()
         Esearch = ccount
@@ -377,6 +379,7 @@ Public Class frmSearch
 
                 If ccount = 1000 Then
                     exampledone = True
+                    a.Close()
                     Exit Sub
                 End If
 
@@ -384,6 +387,7 @@ Public Class frmSearch
 
 
         Loop
+        a.Close()
 
         exampledone = True
 
@@ -504,6 +508,7 @@ Public Class frmSearch
             Next
 
         Loop
+        a.Close()
 
         kanjidone = True
 
@@ -533,7 +538,7 @@ Public Class frmSearch
         If TxtSearchFor.Text = "" Then Exit Function
         If System.IO.File.Exists(filen) = False Then Exit Function
 
-        trans = TxtSearchFor.Text
+        trans = LCase(TxtSearchFor.Text)
         ccount = 0
 
         Me.SuspendLayout()
@@ -588,6 +593,7 @@ Public Class frmSearch
                 End If
             End If
         Loop
+        a.Close()
 
         Me.ResumeLayout()
         ksearch = ccount
