@@ -335,13 +335,13 @@ Public Class FrmQuizTime
         End If
     End Sub
 
-    Private Sub Question_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub FrmQuizTime_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         qformx = Me.Location.X
         qformy = Me.Location.Y
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmQuizTime_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None Then
             qformx = Cursor.Position.X - (Me.Width / 2)
             qformy = Cursor.Position.Y - (Me.Height / 2)
@@ -421,37 +421,34 @@ Public Class FrmQuizTime
         answered(Button2.Text, Button2)
     End Sub
 
-    ''' <summary>
-    ''' Handler names do not match the buttons they handle; go by the Handles clause.
-    ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         answered(Button5.Text, Button5)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         answered(Button6.Text, Button6)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         answered(Button8.Text, Button8)
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         answered(Button7.Text, Button7)
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         answered(Button4.Text, Button4)
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         answered(Button3.Text, Button3)
     End Sub
     Private Sub ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         answered(sender.Text, sender)
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TmrCountDown.Tick
+    Private Sub TmrCountDown_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TmrCountDown.Tick
         ttick += 1
         If Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None Then
             Dim p As System.Drawing.Point = Me.Location
@@ -464,8 +461,8 @@ Public Class FrmQuizTime
             If p.Y > (Cursor.Position.Y + 50) Then p.Y = Cursor.Position.Y - (Me.Height / 2)
             Me.Location = p
         End If
-        ' Tmr ticks at the Timer default of 100 ms because no Interval is set, so 10 ticks make
-        ' one countdown second.
+        ' TmrCountDown ticks at the Timer default of 100 ms because no Interval is set, so 10 ticks
+        ' make one countdown second.
         If ttick >= 10 Then
             Me.BringToFront()
             If Val(LblTime.Text) > 0 Then
@@ -498,7 +495,7 @@ Public Class FrmQuizTime
         Me.InitializeComponent()
     End Sub
 
-    Private Sub Question_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub FrmQuizTime_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         defaultbfont = Me.Button1.Font
     End Sub
 

@@ -84,7 +84,7 @@ Public Class QuizTests
                       wrongcolor = wrong.BackColor
                       quiz.LblTime.Text = "0"
                       For n As Integer = 1 To 10
-                          Fire(quiz, "Timer1_Tick")
+                          Fire(quiz, "TmrCountDown_Tick")
                       Next
                       rightcolor = AnswerButton(quiz).BackColor
                       quiz.Close()
