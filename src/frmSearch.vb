@@ -50,7 +50,7 @@ Public Class frmSearch
 
         RtbAdvancedResults.Clear()
         ' The first result is selected from Timer3 after this handler returns. That selection
-        ' fires ListBox1_SelectedIndexChanged, which fills the detail pane.
+        ' fires LstResults_SelectedIndexChanged, which fills the detail pane.
         Timer3.Enabled = True
 
     End Sub
@@ -905,7 +905,7 @@ Public Class frmSearch
 
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstResults.SelectedIndexChanged
+    Private Sub LstResults_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstResults.SelectedIndexChanged
 
         Dim kara, kanna, engl As String
 
