@@ -55,22 +55,22 @@ Public Class FrmTicker
         b.Font = New Font("Microsoft Sans Serif", 8.25 * mycode.fontscale)
         colorlabel(b)
         b.Location = New System.Drawing.Point(0, Me.Height)
-        Dim soundint As Integer = Int(Rnd() * (mycode.MaxData + 1))
+        Dim wordindex As Integer = Int(Rnd() * (mycode.MaxData + 1))
 
         Dim mynum As Integer = 0
         Dim myinside As Integer = 0
         ' A pick is kept once its score is below -(20 - mynum). The bar rises by one every two
         ' redraws and stops after MaxData/20 steps; MaxData 400 allows 40 redraws.
-        Do While mynum < mycode.MaxData / 20 And mycode.DataScore(soundint) >= -(20 - mynum)
+        Do While mynum < mycode.MaxData / 20 And mycode.DataScore(wordindex) >= -(20 - mynum)
             myinside = myinside + 1
             If myinside = 2 Then
                 myinside = 0
                 mynum = mynum + 1
             End If
-            soundint = Int(Rnd() * (mycode.MaxData + 1))
+            wordindex = Int(Rnd() * (mycode.MaxData + 1))
 
         Loop
-        b.Text = mycode.DataK(soundint) & vbCrLf & mycode.DataH(soundint) & vbCrLf & mycode.DataE(soundint) & vbCrLf & NCoreGetItem(mycode.DataEg(soundint), vbTab, 0)
+        b.Text = mycode.DataK(wordindex) & vbCrLf & mycode.DataH(wordindex) & vbCrLf & mycode.DataE(wordindex) & vbCrLf & NCoreGetItem(mycode.DataEg(wordindex), vbTab, 0)
         b.Height = b.Font.Height * 5
         b.Width = Me.Width
         Return b

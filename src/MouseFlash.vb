@@ -142,7 +142,7 @@ Public Class MouseFlash
         Dim kanji As String
         Dim lastk As String
         Dim hirigana As String
-        Dim enjoy As String
+        Dim meaning As String
         Dim kmatch As Boolean
         If WordFile = "" Then WordFile = filen
         Dim filename As String
@@ -155,12 +155,12 @@ Public Class MouseFlash
             If Len(lin) > 0 And leftstr(lin, 1) <> "'" Then
                 lastk = Trim(NCoreGetItem(lin, "(", 0))
                 hirigana = Trim(ncoregetbetween(lin, "(", ")"))
-                enjoy = Trim(NCoreGetItem(lin, ":", 1)) & Trim(NCoreGetItem(lin, ":", 2)) & Trim(NCoreGetItem(lin, ":", 3))
+                meaning = Trim(NCoreGetItem(lin, ":", 1)) & Trim(NCoreGetItem(lin, ":", 2)) & Trim(NCoreGetItem(lin, ":", 3))
                 ' With no colon on the word line, the meaning is taken from the next line with any
                 ' "Meaning:" label and colons removed.
                 If InStr(lin, ":") = 0 Then
                     lin = sr.ReadLine()
-                    enjoy = Trim(Replace(Replace(lin, "Meaning:", ""), ":", ""))
+                    meaning = Trim(Replace(Replace(lin, "Meaning:", ""), ":", ""))
                 End If
                 kmatch = True
                 For i = 0 To mycode.MaxData
@@ -177,14 +177,14 @@ Public Class MouseFlash
                     mycode.DataH(mycode.MaxData) = hirigana
                     ' Meanings are kept to 60 characters here and examples to 60 in the scores
                     ' file, so long text is cut on every load.
-                    mycode.DataE(mycode.MaxData) = leftstr(enjoy, 60)
+                    mycode.DataE(mycode.MaxData) = leftstr(meaning, 60)
                     ' Import appends each new word to the current word list so it is still there
                     ' on the next start.
                     If import = True Then
                         Dim asw As System.IO.StreamWriter
                         asw = New System.IO.StreamWriter(mycode.WordFile, True, System.Text.Encoding.Unicode)
                         Dim myline As String
-                        myline = lastk & " (" & Trim(hirigana) & ") :: " & Trim(enjoy)
+                        myline = lastk & " (" & Trim(hirigana) & ") :: " & Trim(meaning)
                         asw.WriteLine(myline)
                         asw.Close()
                     End If
