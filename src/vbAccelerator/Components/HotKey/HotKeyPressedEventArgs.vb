@@ -1,5 +1,3 @@
-Imports MouseFlash.vbAccelerator.Components.HotKey
-
 Namespace vbAccelerator.Components.HotKey
 ''' <summary>
 ''' Represents the event that gets raised when a hot key gets
